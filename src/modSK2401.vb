@@ -112,7 +112,8 @@ Public Module modSK2401
         Return If(strValue, "")
     End Function
 
-    '// 構造体の各メンバーを、接頭辞（mstr / mint）を除いた名前のキーで読む
+    '// 構造体の各メンバーを、接頭辞（mstr / mint）を除いた名前のキーで読む。
+    '// Object 型の変数では値型が渡すたびに複写されるため、箱は ValueType で持つ。
     Private Function gFnc項目読込(Of T)(ByVal strSection As String) As T
         Dim objData As ValueType = CType(Activator.CreateInstance(GetType(T)), ValueType)
         For Each fldInfo In GetType(T).GetFields()
