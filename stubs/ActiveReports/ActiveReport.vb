@@ -53,7 +53,6 @@ Public Class ActiveReport
             End If
             For Each xctl In xsec.Elements()
                 Dim ctl = CType(Activator.CreateInstance(GetType(ARControl).Assembly.GetType("DataDynamics.ActiveReports." & xctl.Name.LocalName)), ARControl)
-                subAttr(xctl, "Name", Sub(s) ctl.Name = s)
                 subAttr(xctl, "Left", Sub(s) ctl.Left = Single.Parse(s, Globalization.CultureInfo.InvariantCulture))
                 subAttr(xctl, "Top", Sub(s) ctl.Top = Single.Parse(s, Globalization.CultureInfo.InvariantCulture))
                 subAttr(xctl, "Text", Sub(s) ctl.Text = s)

@@ -66,7 +66,6 @@ End Enum
 
 ''' <summary>位置はインチ。</summary>
 Public MustInherit Class ARControl
-    Public Property Name As String = ""
     Public Property Left As Single
     Public Property Top As Single
     Public Property Text As String = ""
