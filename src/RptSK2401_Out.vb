@@ -1235,7 +1235,7 @@ Public Class RptSK2401_Out
                             dtbTitle.Rows.Add(dtrTitle)
                         End If
                         If .gudt項目Data(Index).mintFlag = 10 Or _
-                            .gudt項目Data(Index).mintFlag = 10 Then
+                            .gudt項目Data(Index).mintFlag = 11 Then
 
                             intJ = intJ + 1
                             dtrTitle = dtbTitle.NewRow()

@@ -84,6 +84,10 @@ Public Class JobTests
         Assert.Equal({"部門", "部門名", "数量", "期首在庫", "仕入高", "売上高", "値引額", "移動入庫", "移動出庫", "在庫ロス", "期末在庫",
                       "入荷高", "予算", "達成率", "粗利額", "粗利率", "回転数(原)"}, Fnc行(strPage, "部門  部門名"))
         Assert.Equal({"原価"}, Fnc行(strPage, "部門  部門名", 1))
+
+        '// 店舗の自由選択（フラグ 11）
+        gFrmプリント範囲.gudt項目Data(1).mintFlag = 11
+        Assert.Equal({"部門", "111", "店舗", "自由選択"}, Fnc行(Fnc印刷().Document.Pages(0), "部門 "))
     End Sub
 
     <Fact>
