@@ -63,7 +63,7 @@ Public Class RptSK2401_Out
     ''' subtotals print, fills the condition header and declares the unbound fields FetchData fills.
     ''' It also sets the subtotal captions, the print header values and the progress maximum.
     ''' </summary>
-    Private Sub RptMT2401_Out_DataInitialize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.DataInitialize
+    Private Sub RptSK2401_Out_DataInitialize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.DataInitialize
 
         '1行印字時にレイアウト設定
 
@@ -187,7 +187,7 @@ Public Class RptSK2401_Out
     ''' last row ends the data, so an empty table ends at the first call. The columns read here must
     ''' hold numbers, because CInt and CDec throw on DBNull or non-numeric text.
     ''' </summary>
-    Private Sub RptMT2401_Out2_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles MyBase.FetchData
+    Private Sub RptSK2401_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles MyBase.FetchData
         Dim intCo_Ct As Integer = gdtbMain.Columns.Count
         Dim int_Ct As Integer = 0
 
