@@ -188,9 +188,6 @@ Public Class RptSK2401_Out
     ''' hold numbers, because CInt and CDec throw on DBNull or non-numeric text.
     ''' </summary>
     Private Sub RptSK2401_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles MyBase.FetchData
-        Dim intCo_Ct As Integer = gdtbMain.Columns.Count
-        Dim int_Ct As Integer = 0
-
         '// データ数逆転で終了
         If mintI > (mintDitailMax - 1) Then
             eArgs.EOF = True               ' 終端
