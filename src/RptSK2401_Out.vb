@@ -1009,9 +1009,6 @@ Public Class RptSK2401_Out
 
         Dim term As System.Data.DataTable = New DataTable
 
-        ' Sort expression on the POSY column, ascending.
-        Dim sort As String = " POSY "
-
         ' term has no columns until this call adds them; Sub検索条件格納 writes to those columns.
         Call subdtbTilet_New_Set(term)
 
@@ -1029,7 +1026,7 @@ Public Class RptSK2401_Out
         ' position with Rows(intI), so the rows are copied in POSY order into a clone with the
         ' same columns. Without this copy, the header slots would follow the order the items were
         ' visited, not POSY.
-        tmpterm.Sort = sort
+        tmpterm.Sort = " POSY "
 
         Dim drv As DataRowView
         For Each drv In tmpterm
