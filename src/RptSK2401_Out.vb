@@ -1010,18 +1010,18 @@ Public Class RptSK2401_Out
         Dim term As System.Data.DataTable = New DataTable
 
         ' term has no columns until this call adds them; Sub検索条件格納 writes to those columns.
-        Call subdtbTilet_New_Set(term)
+        Call subdtbTitle_New_Set(term)
 
         ' Starts at -1 so that after Sub検索条件格納 it holds the index of the last row added, which is
         ' what Sub検索条件設定 expects as its upper bound.
         Dim intI As Integer = -1
         Call Sub検索条件格納(term, intI)
 
-        Dim tmptering As System.Data.DataTable
+        Dim tmpsortterm As System.Data.DataTable
         Dim tmpterm As System.Data.DataView = term.DefaultView
 
 
-        tmptering = term.Clone()
+        tmpsortterm = term.Clone()
         ' The sorted view does not reorder the rows of term itself. Sub検索条件設定 reads rows by
         ' position with Rows(intI), so the rows are copied in POSY order into a clone with the
         ' same columns. Without this copy, the header slots would follow the order the items were
@@ -1030,13 +1030,13 @@ Public Class RptSK2401_Out
 
         Dim drv As DataRowView
         For Each drv In tmpterm
-            tmptering.ImportRow(drv.Row)
+            tmpsortterm.ImportRow(drv.Row)
 
         Next drv
-        ' ImportRow has already copied each row into tmptering, so clearing term does not empty
+        ' ImportRow has already copied each row into tmpsortterm, so clearing term does not empty
         ' the table passed on. term is then pointed at the sorted copy.
         term.Clear()
-        term = tmptering
+        term = tmpsortterm
         ' intI is the index of the last row added, or -1 when no condition was stored. With -1 the
         ' loop in Sub検索条件設定 does not run, and every condition label keeps its layout state.
         Call Sub検索条件設定(term, intI)
@@ -1165,7 +1165,7 @@ Public Class RptSK2401_Out
     End Sub
 
     '2007.08.18
-    Private Sub subdtbTilet_New_Set(ByRef dtbtitle As DataTable)
+    Private Sub subdtbTitle_New_Set(ByRef dtbtitle As DataTable)
         ' Clear removes rows only, and the columns are added right after. This routine therefore
         ' expects a table with no columns yet, and adding the same column names a second time to
         ' one table throws.
