@@ -92,10 +92,10 @@ Public Module modSK2401
         gintIniTotalPage = CInt(Val(gFncIni取得("SK2401", "TotalPage")))
         gHeaderTitle = gFncIni取得("SK2401", "タイトル")
         For intI As Integer = 1 To 2
-            gudt帳票ヘッダー項目Data(intI) = gFnc項目読込(Of udt帳票ヘッダー項目)("帳票ヘッダー" & intI)
+            gudt帳票ヘッダー項目Data(intI) = Fnc項目読込(Of udt帳票ヘッダー項目)("帳票ヘッダー" & intI)
         Next
         For intI As Integer = 1 To 3
-            gudtラジオボックス項目Data(intI) = gFnc項目読込(Of udtラジオボックス項目)("ラジオボックス" & intI)
+            gudtラジオボックス項目Data(intI) = Fnc項目読込(Of udtラジオボックス項目)("ラジオボックス" & intI)
         Next
     End Sub
 
@@ -114,7 +114,7 @@ Public Module modSK2401
 
     '// 構造体の各メンバーを、接頭辞（mstr / mint）を除いた名前のキーで読む。
     '// Object 型の変数では値型が渡すたびに複写されるため、箱は ValueType で持つ。
-    Private Function gFnc項目読込(Of T)(ByVal strSection As String) As T
+    Private Function Fnc項目読込(Of T)(ByVal strSection As String) As T
         Dim objData As ValueType = CType(Activator.CreateInstance(GetType(T)), ValueType)
         For Each fldInfo In GetType(T).GetFields()
             Dim strValue As String = gFncIni取得(strSection, fldInfo.Name.Substring(4))
@@ -125,22 +125,22 @@ Public Module modSK2401
 
     '// 名称取得（無いコードは ""）
     Public Function gFnc店舗名称取得(ByVal objCD As Object) As String
-        Return gFnc名称取得("SELECT tenpo_nm FROM m_tenpo WHERE tenpo_cd = @p0", objCD)
+        Return Fnc名称取得("SELECT tenpo_nm FROM m_tenpo WHERE tenpo_cd = @p0", objCD)
     End Function
 
     Public Function gFnc部門名称取得(ByVal objCD As Object) As String
-        Return gFnc名称取得("SELECT bumon_nm FROM m_bumon WHERE bumon_cd = @p0", objCD)
+        Return Fnc名称取得("SELECT bumon_nm FROM m_bumon WHERE bumon_cd = @p0", objCD)
     End Function
 
     Public Function gFnc分類名称取得(ByVal objCD As Object) As String
-        Return gFnc名称取得("SELECT bunri_nm FROM m_bunri WHERE bunri_cd = @p0", objCD)
+        Return Fnc名称取得("SELECT bunri_nm FROM m_bunri WHERE bunri_cd = @p0", objCD)
     End Function
 
     Public Function gFnc大分類名称取得(ByVal objCD As Object) As String
-        Return gFnc名称取得("SELECT dbnri_nm FROM m_dbnri WHERE dbnri_cd = @p0", objCD)
+        Return Fnc名称取得("SELECT dbnri_nm FROM m_dbnri WHERE dbnri_cd = @p0", objCD)
     End Function
 
-    Private Function gFnc名称取得(ByVal strSQL As String, ByVal objCD As Object) As String
+    Private Function Fnc名称取得(ByVal strSQL As String, ByVal objCD As Object) As String
         Dim dtbName As DataTable = gobjCommDB.gFncSelect(strSQL, CInt(objCD))
         If dtbName.Rows.Count = 0 Then Return ""
         Return CStr(dtbName.Rows(0).Item(0))
