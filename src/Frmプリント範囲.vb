@@ -64,16 +64,16 @@ Public Class Frmプリント範囲
             mlstRbn(intI) = New List(Of RadioButton)
             With gudtラジオボックス項目Data(intI)
                 If .mintFlag <> 1 Then Continue For
-                Dim intValue As New List(Of Integer)
-                Dim strName As New List(Of String)
+                Dim lstValue As New List(Of Integer)
+                Dim lstName As New List(Of String)
                 For intJ As Integer = 1 To 8
                     Dim strChk As String = CStr(GetType(udtラジオボックス項目).GetField("mstrchkNm" & intJ).GetValue(gudtラジオボックス項目Data(intI)))
                     If strChk <> "" Then
-                        intValue.Add(intJ)
-                        strName.Add(strChk)
+                        lstValue.Add(intJ)
+                        lstName.Add(strChk)
                     End If
                 Next
-                mlstRbn(intI) = Fncラジオ作成(.mstrGbxNm, strName.ToArray(), intValue.ToArray(), intY)
+                mlstRbn(intI) = Fncラジオ作成(.mstrGbxNm, lstName.ToArray(), lstValue.ToArray(), intY)
             End With
             intY += 60
         Next
