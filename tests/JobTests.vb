@@ -1,9 +1,9 @@
-''' <summary>仕事ごとに一つ（shared の SK2401.md の J1～J8）。</summary>
+''' <summary>帳票の各機能を、利用者と同じく画面に条件を入れてプレビューして確かめる。</summary>
 Public Class JobTests
     Inherits SK2401TestBase
 
     <Fact>
-    Public Sub J1_店舗ごとの在庫回転率表()
+    Public Sub 店舗ごとの在庫回転率表()
         Dim rpt = Fnc印刷()
         Dim strPage As String = rpt.Document.Pages(0)
 
@@ -28,7 +28,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J2_小計の選択()
+    Public Sub 小計の選択()
         Dim strPage As String = Fnc印刷("分類・大分類計").Document.Pages(0)
         Assert.Equal({"[", "分類計", "]", "123", "180", "147", "12", "12", "6", "176", "204", "0.93"}, Fnc行(strPage, "[ 分類計 ]"))
         Assert.Equal({"11", "紳士服", "539,980", "810,000", "654,000", "54,000", "54,000", "27,000", "792,000", "918,000", "712,800", "111.11%"}, Fnc行(strPage, "[ 分類計 ]", 1))
@@ -43,7 +43,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J3_回転数の基準()
+    Public Sub 回転数の基準()
         '// 原価と数量は期首在庫の単価で分かれる
         For Each strCase In {({"売価", "(売)", "0.95"}), ({"原価", "(原)", "1.01"}), ({"数量", "(数)", "1.00"})}
             Dim strPage As String = Fnc印刷(strCase(0)).Document.Pages(0)
@@ -60,14 +60,14 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J4_期間のタイトル()
+    Public Sub 期間のタイトル()
         For Each strCase In {"月次", "年次", "期間指定"}
             Assert.Contains("在庫回転率表（" & strCase & "）", Fnc印刷(strCase).Document.Pages(0))
         Next
     End Sub
 
     <Fact>
-    Public Sub J5_検索条件の見出し()
+    Public Sub 検索条件の見出し()
         With gFrmプリント範囲
             .txt店舗From.Text = "1"
             .txt店舗To.Text = "2"
@@ -91,7 +91,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J6_本部と店舗端末()
+    Public Sub 本部と店舗端末()
         Dim strTotal As String = Fnc印刷().Document.Pages(2)
         Assert.Equal({"店舗", ":", "店舗合計"}, Fnc行(strTotal, "店舗 :"))
         Assert.Equal({"111", "スーツ", "172", "240", "189", "6", "12", "6", "228", "258", "0.90"}, Fnc行(strTotal, "111 "))
@@ -109,7 +109,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J7_通しページ()
+    Public Sub 通しページ()
         Assert.Equal({"1", "-", "1", "頁"}, Fnc行(Fnc印刷().Document.Pages(2), "", 2).Take(4).ToArray())
         gintIniTotalPage = 1
         sub画面表示()
@@ -120,7 +120,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J8_印刷SEQ()
+    Public Sub 印刷SEQ()
         gobjCommDB.gFncSelect("INSERT INTO t_print_seq VALUES (@p0, 998) ON CONFLICT (pgmid) DO UPDATE SET seq = 998", gstrPGMID)
         Assert.Equal("999", Fnc行(Fnc印刷().Document.Pages(0), "", 2).Last())
         Assert.Equal("0", Fnc行(Fnc印刷().Document.Pages(0), "", 2).Last())
