@@ -343,7 +343,7 @@ Public Class RptSK2401_Out
         Dim stSZAI_TA As Decimal = 0
         Dim stEZAI_TY As Decimal = 0
         Dim stURIALL As Decimal = 0
-        Dim stKAITENSU As Decimal = 0
+        Dim stHEIKIN_ZAIKO As Decimal = 0
 
 
         ' gintRbn3_Type picks the turnover basis: 1 the UKEI boxes, 2 the DKEI boxes, 3 the KOSU
@@ -368,12 +368,12 @@ Public Class RptSK2401_Out
 
         ' Average stock is the plain mean of opening and closing stock. For example, (4,000 +
         ' 6,000) / 2 = 5,000, and sales of 10,000 then print a turnover of 2.00.
-        stKAITENSU = (stSZAI_TA + stEZAI_TY) / 2           '加重平均在庫
+        stHEIKIN_ZAIKO = (stSZAI_TA + stEZAI_TY) / 2           '加重平均在庫
         ' Blank when average stock or sales is below 1, which also keeps the division off zero.
-        If stKAITENSU < 1 Or stURIALL < 1 Then
+        If stHEIKIN_ZAIKO < 1 Or stURIALL < 1 Then
             txtKAITEN.Text = ""
         Else
-            txtKAITEN.Text = Format(stURIALL / stKAITENSU, "#0.00")
+            txtKAITEN.Text = Format(stURIALL / stHEIKIN_ZAIKO, "#0.00")
         End If
 
     End Sub
@@ -410,7 +410,7 @@ Public Class RptSK2401_Out
         Dim stBUNRI_SZAI_TA As Decimal = 0
         Dim stBUNRI_EZAI_TY As Decimal = 0
         Dim stBUNRI_URIALL As Decimal = 0
-        Dim stBUNRI_KAITENSU As Decimal = 0
+        Dim stBUNRI_HEIKIN_ZAIKO As Decimal = 0
 
         Select Case gintRbn3_Type
             Case 1
@@ -430,11 +430,11 @@ Public Class RptSK2401_Out
                 stBUNRI_URIALL = txtBUNRI_URIALL_KOSU.Text
         End Select
 
-        stBUNRI_KAITENSU = (stBUNRI_SZAI_TA + stBUNRI_EZAI_TY) / 2      '加重平均在庫
-        If stBUNRI_KAITENSU < 1 Or stBUNRI_URIALL < 1 Then
+        stBUNRI_HEIKIN_ZAIKO = (stBUNRI_SZAI_TA + stBUNRI_EZAI_TY) / 2      '加重平均在庫
+        If stBUNRI_HEIKIN_ZAIKO < 1 Or stBUNRI_URIALL < 1 Then
             txtKAITEN_S.Text = ""
         Else
-            txtKAITEN_S.Text = Format(stBUNRI_URIALL / stBUNRI_KAITENSU, "#0.00")
+            txtKAITEN_S.Text = Format(stBUNRI_URIALL / stBUNRI_HEIKIN_ZAIKO, "#0.00")
         End If
 
     End Sub
