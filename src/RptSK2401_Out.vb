@@ -22,7 +22,7 @@ Public Class RptSK2401_Out
     Dim i As Integer = 1  '// 行カウンタ
     Private mintGyo As Integer      ''// 明細行数
     Private mintDataMax As Integer  ''// データ最大件数
-    Private mintDitailMax As Integer  ''// データ明細行
+    Private mintDetailMax As Integer  ''// データ明細行
     Private mintMaxPage As Integer  ''// 最大ページ値
     Private mintPage As Integer     ''// ページカウンタ
     Private mbln1LinePrint As Boolean   '//再発行　1行印字フラグ
@@ -38,7 +38,7 @@ Public Class RptSK2401_Out
 
         '初期処理
         '// 明細行＝データ件数
-        mintDitailMax = gdtbMain.Rows.Count
+        mintDetailMax = gdtbMain.Rows.Count
         Me.ReportHeader = Nothing
         Me.PageHeader = Nothing
         Me.GrpHead = Nothing
@@ -178,7 +178,7 @@ Public Class RptSK2401_Out
 
         ' Element 0 carries the progress maximum, the row count. FetchData reports rows done in
         ' element 1.
-        gcntFP.mcntFPintPbar(0) = mintDitailMax
+        gcntFP.mcntFPintPbar(0) = mintDetailMax
 
     End Sub
 
@@ -189,7 +189,7 @@ Public Class RptSK2401_Out
     ''' </summary>
     Private Sub RptSK2401_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles MyBase.FetchData
         '// データ数逆転で終了
-        If mintI > (mintDitailMax - 1) Then
+        If mintI > (mintDetailMax - 1) Then
             eArgs.EOF = True               ' 終端
         Else
             '// Ｆｅｔｃｈされたデータの取得＆設定処理
